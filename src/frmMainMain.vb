@@ -1,0 +1,3 @@
+Public Class frmMainMain
+
+End Class
