@@ -96,31 +96,35 @@ Public Class frmMainBase
         Dim loc As Point = Me.Location
         Dim siz As Size = New Size(SrcBmp.Width, SrcBmp.Height)
         Dim hdc As IntPtr = g.GetHdc()
-        ' The HBITMAP is a separate GDI copy of SrcBmp; it has to be released with DeleteObject,
-        ' which is done below.
-        Dim bmp As IntPtr = SrcBmp.GetHbitmap(Color.Black)
-        ' SrcBmp's DC is borrowed only as a memory DC to hold the HBITMAP; the previous object is
-        ' kept so it can be put back.
-        Dim bpre As IntPtr = SelectObject(hdc, bmp)
-        Dim p As Point
         Dim res As Boolean
-        blend.BlendOp = AC_SRC_OVER
-        blend.BlendFlags = 0
-        blend.SourceConstantAlpha = 255
-        ' A constant alpha of 255 with AC_SRC_ALPHA makes each pixel's own alpha decide its
-        ' transparency, so the rounded frame edges show the desktop through them.
-        blend.AlphaFormat = AC_SRC_ALPHA
+        Try
+            ' The HBITMAP is a separate GDI copy of SrcBmp; it has to be released with DeleteObject,
+            ' which is done below.
+            Dim bmp As IntPtr = SrcBmp.GetHbitmap(Color.Black)
+            ' SrcBmp's DC is borrowed only as a memory DC to hold the HBITMAP; the previous object is
+            ' kept so it can be put back.
+            Dim bpre As IntPtr = SelectObject(hdc, bmp)
+            Dim p As Point
+            blend.BlendOp = AC_SRC_OVER
+            blend.BlendFlags = 0
+            blend.SourceConstantAlpha = 255
+            ' A constant alpha of 255 with AC_SRC_ALPHA makes each pixel's own alpha decide its
+            ' transparency, so the rounded frame edges show the desktop through them.
+            blend.AlphaFormat = AC_SRC_ALPHA
 
-        res = UpdateLayeredWindow(Me.Handle, ptr, loc, siz, hdc, p, 0, blend, ULW_ALPHA)
-        Me.Location = loc
-        ' The original object must be selected back before the bitmap is deleted, because GDI will
-        ' not delete a bitmap that is still selected into a DC.
-        SelectObject(hdc, bpre)
-        DeleteObject(bmp)
-        g.ReleaseHdc(hdc)
-        g0.ReleaseHdc(ptr)
-        g.Dispose()
-        g0.Dispose()
+            res = UpdateLayeredWindow(Me.Handle, ptr, loc, siz, hdc, p, 0, blend, ULW_ALPHA)
+            Me.Location = loc
+            ' The original object must be selected back before the bitmap is deleted, because GDI will
+            ' not delete a bitmap that is still selected into a DC.
+            SelectObject(hdc, bpre)
+            DeleteObject(bmp)
+        Finally
+            ' Windows の呼び出しが失敗しても DC と Graphics は必ず解放する
+            g.ReleaseHdc(hdc)
+            g0.ReleaseHdc(ptr)
+            g.Dispose()
+            g0.Dispose()
+        End Try
 
         ' The failure is raised only after every handle and Graphics has been released, so an
         ' error leaks nothing.
