@@ -82,8 +82,7 @@ Public Class SkinTests
 
     <Fact()> _
     Public Sub TempSettingReadsBackFromFolder()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-        Directory.CreateDirectory(folder)
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
         Dim setting As New TempSetting
         setting.FrameParts = "Frame"
         setting.PanelParts = "Panel"
