@@ -1,6 +1,6 @@
 Public Class GzipTests
 
-    Private Shared Function NewFolder() As String
+    Friend Shared Function NewFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
         Directory.CreateDirectory(folder)
         Return folder

@@ -82,7 +82,7 @@ Public Class SkinTests
 
     <Fact()> _
     Public Sub TempSettingReadsBackFromFolder()
-        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim folder As String = GzipTests.NewFolder()
         Dim setting As New TempSetting
         setting.FrameParts = "Frame"
         setting.PanelParts = "Panel"
