@@ -89,7 +89,7 @@ Public Class Skin
 #Region "クローン"
     Public Function Clone()
         Dim CloneData As New Skin
-        CloneData.Base = Me.Base.Clone
+        If Not IsNothing(Me.Base) Then CloneData.Base = Me.Base.Clone
         CloneData.SkinVersion = Me.SkinVersion
         CloneData.Animation = CopyList(Me.Animation)
         CloneData.Digital = CopyList(Me.Digital)
@@ -102,6 +102,7 @@ Public Class Skin
 
 #Region "配列コピーメソッド"
     Private Function CopyList(ByVal strList() As SkinAnimation) As SkinAnimation()
+        If IsNothing(strList) Then Return Nothing
         Dim Data(strList.Length - 1) As SkinAnimation
         Dim index As Integer = 0
         For Each str As SkinAnimation In strList
@@ -111,6 +112,7 @@ Public Class Skin
         Return Data
     End Function
     Private Function CopyList(ByVal strList() As SkinDigital) As SkinDigital()
+        If IsNothing(strList) Then Return Nothing
         Dim Data(strList.Length - 1) As SkinDigital
         Dim index As Integer = 0
         For Each str As SkinDigital In strList
@@ -122,6 +124,7 @@ Public Class Skin
     End Function
 
     Private Function CopyList(ByVal strList() As SkinRandom) As SkinRandom()
+        If IsNothing(strList) Then Return Nothing
         Dim Data(strList.Length - 1) As SkinRandom
         Dim index As Integer = 0
 
@@ -133,6 +136,7 @@ Public Class Skin
         Return Data
     End Function
     Private Function CopyList(ByVal strList() As SkinStructure) As SkinStructure()
+        If IsNothing(strList) Then Return Nothing
         Dim Data(strList.Length - 1) As SkinStructure
         Dim index As Integer = 0
 

@@ -81,6 +81,17 @@ Public Class SkinTests
     End Sub
 
     <Fact()> _
+    Public Sub CloneKeepsMissingSectionsMissing()
+        ' 新規の定義には Base も Skins / Animation / Digital / Text もない
+        Dim copy As Skin = New Skin().Clone()
+        Assert.Null(copy.Base)
+        Assert.Null(copy.Skins)
+        Assert.Null(copy.Animation)
+        Assert.Null(copy.Digital)
+        Assert.Empty(copy.Random)
+    End Sub
+
+    <Fact()> _
     Public Sub TempSettingReadsBackFromFolder()
         Dim folder As String = GzipTests.NewFolder()
         Dim setting As New TempSetting
