@@ -165,9 +165,9 @@ Public Class Skin
     Public Sub SettingWrite(ByVal strPath)
         SkinVersion = "1.1"
         Dim XmlSetting As New XmlSerializer(GetType(Skin))
-        Dim fs As New IO.FileStream(strPath, IO.FileMode.Create)
-        XmlSetting.Serialize(fs, Me)
-        fs.Close()
+        Using fs As New IO.FileStream(strPath, IO.FileMode.Create)
+            XmlSetting.Serialize(fs, Me)
+        End Using
     End Sub
 #End Region
 
@@ -176,9 +176,9 @@ Public Class Skin
         Dim XmlSetting As New XmlSerializer(GetType(Skin))
         Dim SkinSetting As New Skin
         Try
-            Dim fs As New IO.FileStream(strFile, IO.FileMode.Open)
-            SkinSetting = XmlSetting.Deserialize(fs)
-            fs.Close()
+            Using fs As New IO.FileStream(strFile, IO.FileMode.Open, IO.FileAccess.Read)
+                SkinSetting = XmlSetting.Deserialize(fs)
+            End Using
         Catch
         End Try
 

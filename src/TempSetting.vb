@@ -60,9 +60,9 @@ Public Class TempSetting
 #Region "設定ファイル保存"
     Public Sub SettingWrite(ByVal strSkinPath As String)
         Dim XmlSetting As New XmlSerializer(GetType(TempSetting))
-        Dim fs As New IO.FileStream(strSkinPath & "\TempSetting.xml", IO.FileMode.Create)
-        XmlSetting.Serialize(fs, Me)
-        fs.Close()
+        Using fs As New IO.FileStream(strSkinPath & "\TempSetting.xml", IO.FileMode.Create)
+            XmlSetting.Serialize(fs, Me)
+        End Using
     End Sub
 #End Region
 
@@ -71,9 +71,9 @@ Public Class TempSetting
         Dim XmlSetting As New XmlSerializer(GetType(TempSetting))
         Dim SkinSetting As New TempSetting
         Try
-            Dim fs As New IO.FileStream(strSkinPath & "\" & "TempSetting.xml", IO.FileMode.Open)
-            SkinSetting = XmlSetting.Deserialize(fs)
-            fs.Close()
+            Using fs As New IO.FileStream(strSkinPath & "\" & "TempSetting.xml", IO.FileMode.Open, IO.FileAccess.Read)
+                SkinSetting = XmlSetting.Deserialize(fs)
+            End Using
         Catch
         End Try
         Return SkinSetting
