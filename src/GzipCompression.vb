@@ -44,50 +44,53 @@ Class GzipCompression
         newfs = New FileStream(fileName, FileMode.Create)
         Dim bw As New BinaryWriter(newfs)
 
-        bw.Write(_KEYWORD_)
-        bw.Write(_VERSION_)
-        bw.Write(filePaths.Length)
-        bw.Seek(_OFFSET_, SeekOrigin.Begin)
+        Try
+            bw.Write(_KEYWORD_)
+            bw.Write(_VERSION_)
+            bw.Write(filePaths.Length)
+            bw.Seek(_OFFSET_, SeekOrigin.Begin)
 
-        ' Each entry holds the file name as a BinaryWriter length-prefixed string, the original
-        ' size, the compressed size, then the compressed bytes. Only the file name part is stored,
-        ' so two paths with the same name give two entries that unpack to one file, and the later
-        ' entry wins.
-        For i = 0 To filePaths.Length - 1
-            result += "Count:" & i.ToString & vbNewLine
-            result += "FileName:" & fileNames(i) & vbNewLine
-            gfs = New FileStream(filePaths(i), FileMode.Open)
-            ' CInt throws OverflowException for a file of 2 GiB or more.
-            lenData = CInt(gfs.Length)
-            Dim data(lenData) As Byte
-            Dim readLen As Integer
-            readLen = gfs.Read(data, 0, lenData)
-            gfs.Close()
-            ' On a short read the partly written output file stays on disk and Nothing is
-            ' returned.
-            If readLen <> lenData Then
-                bw.Close()
-                newfs.Close()
-                MsgBox("読み込みに失敗しました")
-                Return Nothing
-            End If
-            cms = New MemoryStream(lenData)
-            ' leaveOpen True keeps cms open after stream.Close(). That Close flushes the last
-            ' compressed block, so cms.Length and ToArray are only complete once it has run.
-            Dim stream As New GZipStream(cms, CompressionMode.Compress, True)
-            stream.Write(data, 0, lenData)
-            stream.Close()
+            ' Each entry holds the file name as a BinaryWriter length-prefixed string, the original
+            ' size, the compressed size, then the compressed bytes. Only the file name part is stored,
+            ' so two paths with the same name give two entries that unpack to one file, and the later
+            ' entry wins.
+            For i = 0 To filePaths.Length - 1
+                result += "Count:" & i.ToString & vbNewLine
+                result += "FileName:" & fileNames(i) & vbNewLine
+                gfs = New FileStream(filePaths(i), FileMode.Open)
+                ' CInt throws OverflowException for a file of 2 GiB or more.
+                lenData = CInt(gfs.Length)
+                Dim data(lenData) As Byte
+                Dim readLen As Integer
+                readLen = gfs.Read(data, 0, lenData)
+                gfs.Close()
+                ' On a short read the partly written output file stays on disk and Nothing is
+                ' returned.
+                If readLen <> lenData Then
+                    bw.Close()
+                    newfs.Close()
+                    MsgBox("読み込みに失敗しました")
+                    Return Nothing
+                End If
+                cms = New MemoryStream(lenData)
+                ' leaveOpen True keeps cms open after stream.Close(). That Close flushes the last
+                ' compressed block, so cms.Length and ToArray are only complete once it has run.
+                Dim stream As New GZipStream(cms, CompressionMode.Compress, True)
+                stream.Write(data, 0, lenData)
+                stream.Close()
 
-            bw.Write(fileNames(i))  'ファイル名
-            bw.Write(lenData)       '元ファイルのサイズ
-            bw.Write(CInt(cms.Length))    '圧縮ファイルのサイズ
-            bw.Write(cms.ToArray)
-            result += "OriginalSize:" & lenData.ToString & vbNewLine
-            result += "CompressionSize:" & CInt(cms.Length).ToString & vbNewLine
-            cms.Close()
-        Next
-        bw.Close()
-        newfs.Close()
+                bw.Write(fileNames(i))  'ファイル名
+                bw.Write(lenData)       '元ファイルのサイズ
+                bw.Write(CInt(cms.Length))    '圧縮ファイルのサイズ
+                bw.Write(cms.ToArray)
+                result += "OriginalSize:" & lenData.ToString & vbNewLine
+                result += "CompressionSize:" & CInt(cms.Length).ToString & vbNewLine
+                cms.Close()
+            Next
+        Finally
+            bw.Close()
+            newfs.Close()
+        End Try
         Return result
     End Function
 
@@ -128,49 +131,49 @@ Class GzipCompression
 
         Dim newfs As New FileStream(gzipsFileName, FileMode.Open)
         Dim br As New BinaryReader(newfs)
-        keyword = br.ReadInt32
-        If keyword <> _KEYWORD_ Then
-            br.Close()
-            newfs.Close()
-            MsgBox("指定のファイルは " & _EXTENSION_ & " ファイルではありません")
-            Exit Sub
-        End If
-        version = br.ReadInt32
-        count = br.ReadInt32
-        ' Must match the Seek in Compress, or the first entry name is read from the header.
-        br.BaseStream.Seek(_OFFSET_, SeekOrigin.Begin)
-
-        For loopCount = 0 To count - 1
-            fileName = pathString & "\" & br.ReadString()
-            ' A name such as "..\a.png" under "D:\out" resolves to "D:\a.png" and is refused here.
-            ' Entries before it have already been written.
-            If Not IsInsideFolder(pathString & "\", fileName) Then
+        Try
+            keyword = br.ReadInt32
+            If keyword <> _KEYWORD_ Then
                 br.Close()
                 newfs.Close()
-                MsgBox("格納されているファイル名が不正です")
+                MsgBox("指定のファイルは " & _EXTENSION_ & " ファイルではありません")
                 Exit Sub
             End If
-            ' The original size is read only to step over it. Dropping this read would misalign
-            ' every field after it.
-            lenGeneratedData = br.ReadInt32
-            lenData = br.ReadInt32 '圧縮データサイズ
-            Dim cdata(lenData) As Byte
-            cdata = br.ReadBytes(lenData)
-            Dim cms As New MemoryStream(cdata)
-            ' FileMode.Create replaces any existing file of the same name.
-            Dim newfs2 As New FileStream(fileName, FileMode.Create)
-            Dim stream As New GZipStream(cms, CompressionMode.Decompress)
-            Do
-                readLen = stream.ReadByte
-                If readLen = -1 Then Exit Do
-                newfs2.WriteByte(CByte(readLen))
-            Loop
-            stream.Close()
-            newfs2.Close()
-        Next
+            version = br.ReadInt32
+            count = br.ReadInt32
+            ' Must match the Seek in Compress, or the first entry name is read from the header.
+            br.BaseStream.Seek(_OFFSET_, SeekOrigin.Begin)
 
-        br.Close()
-        newfs.Close()
+            For loopCount = 0 To count - 1
+                fileName = pathString & "\" & br.ReadString()
+                ' A name such as "..\a.png" under "D:\out" resolves to "D:\a.png" and is refused here.
+                ' Entries before it have already been written.
+                If Not IsInsideFolder(pathString & "\", fileName) Then
+                    br.Close()
+                    newfs.Close()
+                    MsgBox("格納されているファイル名が不正です")
+                    Exit Sub
+                End If
+                ' The original size is read only to step over it. Dropping this read would misalign
+                ' every field after it.
+                lenGeneratedData = br.ReadInt32
+                lenData = br.ReadInt32 '圧縮データサイズ
+                Dim cdata(lenData) As Byte
+                cdata = br.ReadBytes(lenData)
+                Dim cms As New MemoryStream(cdata)
+                ' FileMode.Create replaces any existing file of the same name.
+                Using newfs2 As New FileStream(fileName, FileMode.Create), stream As New GZipStream(cms, CompressionMode.Decompress)
+                    Do
+                        readLen = stream.ReadByte
+                        If readLen = -1 Then Exit Do
+                        newfs2.WriteByte(CByte(readLen))
+                    Loop
+                End Using
+            Next
+        Finally
+            br.Close()
+            newfs.Close()
+        End Try
     End Sub
 
     Private Function IsInsideFolder(ByVal baseDir As String, ByVal target As String) As Boolean
