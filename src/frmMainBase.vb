@@ -113,6 +113,8 @@ Public Class frmMainBase
             blend.AlphaFormat = AC_SRC_ALPHA
 
             res = UpdateLayeredWindow(Me.Handle, ptr, loc, siz, hdc, p, 0, blend, ULW_ALPHA)
+            ' 後の SelectObject が上書きする前にエラーコードを取っておく
+            intError = Marshal.GetLastWin32Error()
             Me.Location = loc
             ' The original object must be selected back before the bitmap is deleted, because GDI will
             ' not delete a bitmap that is still selected into a DC.
