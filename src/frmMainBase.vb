@@ -97,10 +97,11 @@ Public Class frmMainBase
         Dim siz As Size = New Size(SrcBmp.Width, SrcBmp.Height)
         Dim hdc As IntPtr = g.GetHdc()
         Dim res As Boolean
+        Dim intError As Integer
         Try
             ' The HBITMAP is a separate GDI copy of SrcBmp; it has to be released with DeleteObject,
-            ' which is done below.
-            Dim bmp As IntPtr = SrcBmp.GetHbitmap(Color.Black)
+            ' which is done below. A fully transparent background keeps each pixel's alpha in it.
+            Dim bmp As IntPtr = SrcBmp.GetHbitmap(Color.FromArgb(0))
             ' SrcBmp's DC is borrowed only as a memory DC to hold the HBITMAP; the previous object is
             ' kept so it can be put back.
             Dim bpre As IntPtr = SelectObject(hdc, bmp)
@@ -131,7 +132,7 @@ Public Class frmMainBase
         ' The failure is raised only after every handle and Graphics has been released, so an
         ' error leaks nothing.
         If res = False Then
-            Throw New ApplicationException(Marshal.GetLastWin32Error().ToString())
+            Throw New ApplicationException(intError.ToString())
         End If
     End Sub
 
@@ -409,7 +410,9 @@ Public Class frmMainBase
         g.DrawImage(bmpPR, intMeWidth - bmpPR.Width, My.Resources.PRT.Height, bmpPR.Width, intMeHeight - My.Resources.PRT.Height - My.Resources.PRB.Height)    'PR
 
         'フレーム背景
-        g.FillRectangle(New SolidBrush(colBackColor), My.Resources.PL.Width, My.Resources.PT.Height, Me.intMeWidth - My.Resources.PR.Width - My.Resources.PL.Width, Me.intMeHeight - My.Resources.PB.Height - My.Resources.PT.Height)  'Background
+        Using brushBack As New SolidBrush(colBackColor)
+            g.FillRectangle(brushBack, My.Resources.PL.Width, My.Resources.PT.Height, Me.intMeWidth - My.Resources.PR.Width - My.Resources.PL.Width, Me.intMeHeight - My.Resources.PB.Height - My.Resources.PT.Height)  'Background
+        End Using
 
         '上部バー
         Dim fontDigital As Font = New Font("ＭＳ ゴシック", 12, FontStyle.Bold)
