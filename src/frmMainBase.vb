@@ -446,6 +446,8 @@ Public Class frmMainBase
         g.Dispose()
         bmpDraw.Dispose()
         g2.Dispose()
+        fontDigital.Dispose()
+        brush.Dispose()
 
     End Sub
 
