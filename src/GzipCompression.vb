@@ -14,19 +14,14 @@ Class GzipCompression
     Private _EXTENSION_ As String = ".skin"
 
     Public Sub Compress(ByVal fileName As String, ByVal filePath As String)
-        Dim array(0) As String
-        array(0) = filePath
-
-        Compress(fileName, array)
+        Compress(fileName, New String() {filePath})
 
     End Sub
 
     Public Function Compress(ByVal fileName As String, ByVal filePaths() As String) As String
-        Dim fi() As IO.FileInfo
         Dim fileNames(filePaths.Length) As String
         Dim i As Integer
         Dim gfs As IO.FileStream
-        Dim cfs As IO.FileStream
         Dim cms As MemoryStream
         Dim lenData As Integer
         Dim newfs As FileStream
@@ -84,7 +79,7 @@ Class GzipCompression
                 bw.Write(CInt(cms.Length))    '圧縮ファイルのサイズ
                 bw.Write(cms.ToArray)
                 result += "OriginalSize:" & lenData.ToString & vbNewLine
-                result += "CompressionSize:" & CInt(cms.Length).ToString & vbNewLine
+                result += "CompressionSize:" & cms.Length.ToString & vbNewLine
                 cms.Close()
             Next
         Finally
@@ -158,8 +153,7 @@ Class GzipCompression
                 ' every field after it.
                 lenGeneratedData = br.ReadInt32
                 lenData = br.ReadInt32 '圧縮データサイズ
-                Dim cdata(lenData) As Byte
-                cdata = br.ReadBytes(lenData)
+                Dim cdata() As Byte = br.ReadBytes(lenData)
                 Dim cms As New MemoryStream(cdata)
                 ' FileMode.Create replaces any existing file of the same name.
                 Using newfs2 As New FileStream(fileName, FileMode.Create), stream As New GZipStream(cms, CompressionMode.Decompress)
