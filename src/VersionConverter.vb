@@ -9,12 +9,12 @@ Public Class VersionConverter
         As String, ByVal typeName As String) As Type
 
         Dim exeAssembly As String = Assembly.GetExecutingAssembly.FullName
-        Dim ObjectAsembly As String = GetType(AllObject).FullName
+        Dim ObjectTypeName As String = GetType(AllObject).FullName
         If exeAssembly <> assemblyName Then
             assemblyName = assemblyName.Replace("SkinMaker", "EasySkinCreator")
         End If
 
-        If ObjectAsembly <> typeName Then
+        If ObjectTypeName <> typeName Then
             typeName = typeName.Replace("SkinMaker.AllObject", "EasySkinCreator.AllObject")
         End If
 
