@@ -149,7 +149,7 @@ Public Class frmMainBase
         End Get
     End Property
 
-    Private Sub frmDisplayOptionBase_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMainBase_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' These assignments replace the User Variable defaults; with flgResizable False, only
         ' dragging is possible and no edge resizing happens.
         intMeWidth = 750
@@ -213,7 +213,7 @@ Public Class frmMainBase
 
     End Sub
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub frmMainBase_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         ' The grab point is recorded only at the start of a gesture, so later presses during the
         ' same gesture do not move the anchor.
         If flgMove = False And flgSizeX = False And flgSizeY = False Then
@@ -281,7 +281,7 @@ Public Class frmMainBase
     End Sub
 
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub frmMainBase_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If flgMove = True Then
             If flgSizeX = True Or flgSizeY = True Then
                 'フォームのリサイズ
@@ -362,7 +362,7 @@ Public Class frmMainBase
     End Sub
 
 
-    Public Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Public Sub frmMainBase_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         Dim flgEdge As Boolean = False
 
         If flgMove = True And flgEdge = True Then
@@ -417,7 +417,7 @@ Public Class frmMainBase
         '上部バー
         Dim fontDigital As Font = New Font("ＭＳ ゴシック", 12, FontStyle.Bold)
         Dim brush As SolidBrush = New SolidBrush(Color.Black)
-        Dim strVer() As String = My.Application.Info.Version.ToString.Split(CChar("."))
+        Dim strVer() As String = My.Application.Info.Version.ToString.Split("."c)
 
         g.DrawString(frmSub.Text & strVer(0) & "." & strVer(1), fontDigital, brush, 20, 15)
 
