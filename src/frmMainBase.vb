@@ -92,7 +92,7 @@ Public Class frmMainBase
         ' exactly as large as SrcBmp.
         Dim g0 As Graphics = Graphics.FromHwnd(IntPtr.Zero)
         Dim g As Graphics = Graphics.FromImage(SrcBmp)
-        Dim ptr As IntPtr = g0.GetHdc()
+        Dim hdcScreen As IntPtr = g0.GetHdc()
         Dim loc As Point = Me.Location
         Dim siz As Size = New Size(SrcBmp.Width, SrcBmp.Height)
         Dim hdc As IntPtr = g.GetHdc()
@@ -113,7 +113,7 @@ Public Class frmMainBase
             ' transparency, so the rounded frame edges show the desktop through them.
             blend.AlphaFormat = AC_SRC_ALPHA
 
-            res = UpdateLayeredWindow(Me.Handle, ptr, loc, siz, hdc, p, 0, blend, ULW_ALPHA)
+            res = UpdateLayeredWindow(Me.Handle, hdcScreen, loc, siz, hdc, p, 0, blend, ULW_ALPHA)
             ' 後の SelectObject が上書きする前にエラーコードを取っておく
             intError = Marshal.GetLastWin32Error()
             Me.Location = loc
@@ -124,7 +124,7 @@ Public Class frmMainBase
         Finally
             ' Windows の呼び出しが失敗しても DC と Graphics は必ず解放する
             g.ReleaseHdc(hdc)
-            g0.ReleaseHdc(ptr)
+            g0.ReleaseHdc(hdcScreen)
             g.Dispose()
             g0.Dispose()
         End Try
