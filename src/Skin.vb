@@ -101,59 +101,59 @@ Public Class Skin
 #End Region
 
 #Region "配列コピーメソッド"
-    Private Function CopyList(ByVal strList() As SkinAnimation) As SkinAnimation()
-        If IsNothing(strList) Then Return Nothing
-        Dim Data(strList.Length - 1) As SkinAnimation
+    Private Function CopyList(ByVal list() As SkinAnimation) As SkinAnimation()
+        If IsNothing(list) Then Return Nothing
+        Dim Data(list.Length - 1) As SkinAnimation
         Dim index As Integer = 0
-        For Each str As SkinAnimation In strList
-            Data(index) = str.Clone()
+        For Each item As SkinAnimation In list
+            Data(index) = item.Clone()
             index += 1
         Next
         Return Data
     End Function
-    Private Function CopyList(ByVal strList() As SkinDigital) As SkinDigital()
-        If IsNothing(strList) Then Return Nothing
-        Dim Data(strList.Length - 1) As SkinDigital
+    Private Function CopyList(ByVal list() As SkinDigital) As SkinDigital()
+        If IsNothing(list) Then Return Nothing
+        Dim Data(list.Length - 1) As SkinDigital
         Dim index As Integer = 0
-        For Each str As SkinDigital In strList
-            Data(index) = str.Clone()
-            index += 1
-        Next
-
-        Return Data
-    End Function
-
-    Private Function CopyList(ByVal strList() As SkinRandom) As SkinRandom()
-        If IsNothing(strList) Then Return Nothing
-        Dim Data(strList.Length - 1) As SkinRandom
-        Dim index As Integer = 0
-
-        For Each str As SkinRandom In strList
-            Data(index) = str.Clone()
+        For Each item As SkinDigital In list
+            Data(index) = item.Clone()
             index += 1
         Next
 
         Return Data
     End Function
-    Private Function CopyList(ByVal strList() As SkinStructure) As SkinStructure()
-        If IsNothing(strList) Then Return Nothing
-        Dim Data(strList.Length - 1) As SkinStructure
+
+    Private Function CopyList(ByVal list() As SkinRandom) As SkinRandom()
+        If IsNothing(list) Then Return Nothing
+        Dim Data(list.Length - 1) As SkinRandom
         Dim index As Integer = 0
 
-        For Each str As SkinStructure In strList
-            Data(index) = str.Clone()
+        For Each item As SkinRandom In list
+            Data(index) = item.Clone()
             index += 1
         Next
 
         Return Data
     End Function
-    Private Function CopyList(ByVal strList() As SkinText) As SkinText()
-        If IsNothing(strList) Then Return Nothing
-        Dim Data(strList.Length - 1) As SkinText
+    Private Function CopyList(ByVal list() As SkinStructure) As SkinStructure()
+        If IsNothing(list) Then Return Nothing
+        Dim Data(list.Length - 1) As SkinStructure
         Dim index As Integer = 0
 
-        For Each str As SkinText In strList
-            Data(index) = str.Clone()
+        For Each item As SkinStructure In list
+            Data(index) = item.Clone()
+            index += 1
+        Next
+
+        Return Data
+    End Function
+    Private Function CopyList(ByVal list() As SkinText) As SkinText()
+        If IsNothing(list) Then Return Nothing
+        Dim Data(list.Length - 1) As SkinText
+        Dim index As Integer = 0
+
+        For Each item As SkinText In list
+            Data(index) = item.Clone()
             index += 1
         Next
 
